@@ -145,7 +145,7 @@ Module Module1
     ' 教材プログラム起動エントリーポイント
     ' ----------------------------------------------------------------------------
     Sub Main()
-
+        Application.Run(New MainForm())
     End Sub
 
     ''' <summary>
