@@ -321,7 +321,7 @@ Public Class MainForm
         Dim src As String
         Dim newsrc As String
 
-        Dim ratio As Double = Me.Width / (Me.Width + xlApp.Width * 96 / 72)
+        Dim ratio As Double = Math.Round(Me.Width / (Me.Width + xlApp.Width * 96 / 72), 1)
         If ratio < 0.3 Then Return
         ratio = ratio - 0.1
 
@@ -352,7 +352,7 @@ Public Class MainForm
         Dim src As String
         Dim newsrc As String
 
-        Dim ratio As Double = Me.Width / (Me.Width + xlApp.Width * 96 / 72)
+        Dim ratio As Double = Math.Round(Me.Width / (Me.Width + xlApp.Width * 96 / 72), 1)
         If ratio > 0.7 Then Return
         ratio = ratio + 0.1
 

@@ -179,6 +179,6 @@ Public Class SettingForm
         goCoverBtnPB.Image = My.Resources.goCoverOver
 
         ' Each handler has already saved its change, so closing needs no separate apply step.
-        Me.Dispose()
+        Me.Close()
     End Sub
 End Class
