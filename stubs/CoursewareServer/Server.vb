@@ -1,11 +1,6 @@
 ' Stand-in for the courseware's web server (www.courseware.example), which this machine cannot reach.
 ' It listens on 127.0.0.1; with http_proxy pointed at it, System.Net sends it the courseware's
 ' requests. Usage: CoursewareServer.exe PORT HISTORY_FILE
-Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Text
-Imports System.Text.RegularExpressions
 
 Public Module Server
 

@@ -1,9 +1,6 @@
 ' Stand-in for the Flash player ActiveX control (AxShockwaveFlashObjects.AxShockwaveFlash), which this
 ' machine lacks. A plain control that keeps the movie's address and whether it plays, and paints the
 ' address as text. It plays nothing.
-Imports System.ComponentModel
-Imports System.Drawing
-Imports System.Windows.Forms
 
 Namespace AxShockwaveFlashObjects
 

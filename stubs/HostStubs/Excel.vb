@@ -1,7 +1,5 @@
 ' Stand-in for Excel 2003's object model (Microsoft.Office.Interop.Excel), which this machine lacks.
 ' A plain object model that holds cells: no window, no calculation; a formula is kept as text.
-Imports System.Collections.Generic
-Imports System.Runtime.InteropServices
 
 Namespace Microsoft.Office.Interop.Excel
 

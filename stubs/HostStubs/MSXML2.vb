@@ -1,6 +1,5 @@
 ' Stand-in for MSXML's XMLHTTP 3.0 (MSXML2.XMLHTTP30), which this machine lacks.
 ' It makes the request for real through System.Net, so the proxy setting applies.
-Imports System.Net
 
 Namespace MSXML2
 

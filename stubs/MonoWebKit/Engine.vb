@@ -2,11 +2,6 @@
 ' A plain engine: it fetches a page through System.Net (so the proxy setting applies), keeps its
 ' source and the elements that carry an id, and raises the load events. It draws nothing and runs
 ' no script.
-Imports System.Collections.Generic
-Imports System.IO
-Imports System.Net
-Imports System.Text.RegularExpressions
-Imports Mono.WebBrowser
 
 Namespace Mono.WebKit
 

@@ -2,12 +2,6 @@
 ' (MONO_BROWSER_ENGINE=webkit). Mono.WebBrowser's interfaces hold an event whose handler returns a
 ' value, which Visual Basic cannot declare, so each interface is served by a proxy that hands its
 ' calls to a plain object of this assembly: a member that the object lacks answers its type's default.
-Imports System.Collections.Generic
-Imports System.Reflection
-Imports System.Runtime.Remoting
-Imports System.Runtime.Remoting.Activation
-Imports System.Runtime.Remoting.Messaging
-Imports System.Runtime.Remoting.Proxies
 
 Namespace Mono.WebKit
 

@@ -1,5 +1,3 @@
-Imports TryMasterXL
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>One test a job of the courseware, run the way a user does.</summary>

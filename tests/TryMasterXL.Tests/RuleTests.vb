@@ -1,6 +1,3 @@
-Imports TryMasterXL
-Imports Microsoft.Office.Interop
-
 ''' <summary>The rules, branches and error paths that the jobs rest on.</summary>
 Public Class RuleTests
 
@@ -11,11 +8,13 @@ Public Class RuleTests
     <InlineData("n", "", "", "3", 1024, 768)>
     <InlineData("u", "1100", "800", "4", 1100, 800)>
     Public Sub EachSizeAndPositionIsSavedAndReadBack(sizeType As String, width As String, height As String, locType As String, w As Integer, h As Integer)
+        IO.File.Delete(IO.Path.Combine(Folder, "TryMasterXL", "setting.txt"))
         Dim area As Drawing.Rectangle = Screen.PrimaryScreen.WorkingArea
         If w < 0 Then w = area.Width : h = area.Height
         Dim left As Integer() = {area.Left + (area.Width - w) \ 2, area.Left, area.Right - w, area.Left, area.Right - w}
         Dim top As Integer() = {area.Top + (area.Height - h) \ 2, area.Top, area.Top, area.Bottom - h, area.Bottom - h}
         SetCoursewareSize(sizeType, width, height, locType)
+        Assert.Equal({sizeType, width, height, locType}, IO.File.ReadAllLines(IO.Path.Combine(Folder, "TryMasterXL", "setting.txt")))
         CoursewareSizeType = Nothing
         CoursewareWidth = 0
         CoursewareTop = 0
@@ -140,6 +139,16 @@ Public Class RuleTests
         AnswerFormWidth = 832
         MovieFormHeight = 692
         MovieFormWidth = 832
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub StartExcelDispositionRunsAgainstTheExcelStandIn()
+        Dim form As MainForm = Open()
+        Dim excel As Excel.Application = Nothing
+        form.StartExcelDisposition(excel, Nothing)
+        Assert.Equal(CDbl(CoursewareTop), excel.Top)
+        Assert.Equal(CInt(CoursewareWidth / 3), form.Width)
         form.Close()
     End Sub
 
