@@ -4,8 +4,6 @@
 Namespace Microsoft.Office.Interop.Excel
 
     Public Enum XlWindowState
-        xlMaximized = -4137
-        xlMinimized = -4140
         xlNormal = -4143
     End Enum
 
@@ -23,6 +21,7 @@ Namespace Microsoft.Office.Interop.Excel
         Public ReadOnly Property CommandBars As New Microsoft.Office.Core.CommandBars(
             "Worksheet Menu Bar", "標準", "書式設定", "図形描画", "グラフ", "Web")
         Public ReadOnly Property Workbooks As New Workbooks(Me)
+
         Public Sub Quit()
             Visible = False
         End Sub
@@ -30,16 +29,13 @@ Namespace Microsoft.Office.Interop.Excel
 
     Public Class Workbooks
         Private ReadOnly _app As Application
-        Private ReadOnly _books As New List(Of Workbook)
 
         Friend Sub New(app As Application)
             _app = app
         End Sub
 
         Public Function Add() As Workbook
-            Dim book As New Workbook(_app.SheetsInNewWorkbook)
-            _books.Add(book)
-            Return book
+            Return New Workbook(_app.SheetsInNewWorkbook)
         End Function
     End Class
 

@@ -4,7 +4,6 @@ Namespace Microsoft.Office.Core
 
     Public Enum MsoBarProtection
         msoBarNoProtection = 0
-        msoBarNoCustomize = 1
     End Enum
 
     Public Class CommandBars
