@@ -4,8 +4,7 @@ Public Class SettingForm
         CoursewareHeightTooSmall.Visible = False
         ' Shows the full display bounds, while the size checks compare against WorkingArea.
         DisplaySizeLbl.Text = "現在お使いのディスプレイの解像度：幅" + Trim(Screen.PrimaryScreen.Bounds.Width) + "ピクセル・高さ" + Trim(Screen.PrimaryScreen.Bounds.Height) + "ピクセル"
-        Me.Width = 630
-        Me.Height = 400
+        Me.AutoSize = True
         ' Setting Checked here fires the CheckedChanged handlers, so opening the form saves the
         ' settings again through SetCoursewareSize.
         If CoursewareSizeType.Equals("m") Then

@@ -167,10 +167,12 @@ Public Class JobTests
     Public Sub SettingsDialogSavesTheTypedSizeAndCornerAndTheWindowTakesThem()
         Dim form As MainForm = Open()
         Dim timer As New Timer() With {.Interval = 50}
+        Dim clickable As Boolean
         AddHandler timer.Tick,
             Sub()
                 timer.Stop()
                 Dim dialog As SettingForm = Application.OpenForms.OfType(Of SettingForm)().Single()
+                clickable = dialog.ClientRectangle.Contains(dialog.goCoverBtnPB.Bounds)
                 dialog.user_courseware_size.Checked = True
                 dialog.UserCoursewareWidth.Text = "800"
                 Assert.True(dialog.CoursewareWidthTooSmall.Visible)
@@ -181,6 +183,7 @@ Public Class JobTests
             End Sub
         timer.Start()
         form.SettingToolStripMenuItem.PerformClick()
+        Assert.True(clickable, "goCover lies outside the dialog's client area")
         Dim area As Drawing.Rectangle = Screen.PrimaryScreen.WorkingArea
         Assert.Equal(New Drawing.Rectangle(area.Right - 1100, area.Bottom - 800, 1100, 800), form.Bounds)
         Assert.Equal({"u", "1100", "800", "4"}, IO.File.ReadAllLines(IO.Path.Combine(Folder, "TryMasterXL", "setting.txt")))
