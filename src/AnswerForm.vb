@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Explanation window. Its size is kept in AnswerFormHeight and AnswerFormWidth, so the next window
-''' reopens at the last size set with larger or smaller.
+''' reopens at the last size set with larger, normal or smaller.
 ''' </summary>
 Public Class AnswerForm
     Dim fh, fw As Integer
@@ -59,16 +59,19 @@ Public Class AnswerForm
     Private Sub closeBtnPB_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles closeBtnPB.MouseUp
         closeBtnPB.Image = My.Resources.closeBtnOver
         ' The form has no control box, so this handler is the usual place where the open-window
-        ' flags are cleared.
+        ' flags are cleared; FormClosed clears them for any other close.
         AnswerShowing = False
         AnswerShowingForm = Nothing
         ' 解説の終了情報を送る
         Dim insert As String = InsertHistory
         Dim httpFileStream As New MSXML2.XMLHTTP30
         ' "c" marks the close. It is sent before Close and blocks the same way as the request on
-        ' load.
+        ' load; a failed report does not keep the window open.
         httpFileStream.open("GET", insert & "&text_window=c", False)
-        httpFileStream.send()
+        Try
+            httpFileStream.send()
+        Catch ex As Exception
+        End Try
 
         Me.Close()
     End Sub
@@ -120,10 +123,11 @@ Public Class AnswerForm
     End Sub
     Private Sub normalBtnPB_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles normalBtnPB.MouseUp
         normalBtnPB.Image = My.Resources.normalBtnOver
-        ' This resets to the designer size but does not store it, so a later window still opens at
-        ' the last enlarged or shrunk size.
+        ' This resets to the designer size and stores it, so a later window opens at that size too.
         Me.Height = 692
         Me.Width = 832
+        AnswerFormHeight = Me.Height
+        AnswerFormWidth = Me.Width
     End Sub
 
     ' largerボタン
@@ -150,4 +154,20 @@ Public Class AnswerForm
 
     End Sub
 
+    ''' <summary>
+    ''' Alt+F4 and the system's close skip the close button, so a window still flagged as showing
+    ''' clears its flags and sends its close report here.
+    ''' </summary>
+    Private Sub AnswerForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If AnswerShowingForm Is Me Then
+            AnswerShowing = False
+            AnswerShowingForm = Nothing
+            Dim httpFileStream As New MSXML2.XMLHTTP30
+            httpFileStream.open("GET", InsertHistory & "&text_window=c", False)
+            Try
+                httpFileStream.send()
+            Catch ex As Exception
+            End Try
+        End If
+    End Sub
 End Class

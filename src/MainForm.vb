@@ -491,7 +491,7 @@ Public Class MainForm
             Dim jb As New MSXML2.XMLHTTP30
 
             Dim xlVersion As String = xlApp.Version
-            jb.open("GET", insert_history_URL & "&answer=" & correct & "&answers=" & correct_details & "&answers_desc=" & xlVersion & "@!|" & error_msg, False)
+            jb.open("GET", insert_history_URL & "&answer=" & correct & "&answers=" & correct_details & "&answers_desc=" & Uri.EscapeDataString(xlVersion & "@!|" & error_msg), False)
 
             jb.send()     ' 解析実行
         End If

@@ -50,7 +50,7 @@ Public Class MovieForm
         fh = Me.Height
         fw = Me.Width
         MovieShowing = True
-        ' These shared flags are cleared only in closeBtnPB_MouseUp.
+        ' These shared flags are cleared in closeBtnPB_MouseUp, or in FormClosed for any other close.
         MovieShowingForm = Me
         '-- インサートとして履歴をとる
         Dim xmlhttp As New MSXML2.XMLHTTP30
@@ -86,9 +86,12 @@ Public Class MovieForm
         '-- インサートとして履歴をとる
         Dim xmlhttp As New MSXML2.XMLHTTP30
         ' This is also synchronous, so the window stays open until the "c" (close) report has been
-        ' answered.
+        ' answered; a failed report does not keep it open.
         xmlhttp.open("GET", InsertHistory + "&movie_window=c", False)
-        xmlhttp.send()
+        Try
+            xmlhttp.send()
+        Catch ex As Exception
+        End Try
 
         Me.Close()
     End Sub
@@ -148,9 +151,11 @@ Public Class MovieForm
         normalBtnPB.Image = My.Resources.normalBtnOver
 
         ' These values equal DefaultFormHeight and DefaultFormWidth. MovieFormHeight and
-        ' MovieFormWidth are not reset, so the next window still opens at the last zoomed size.
+        ' MovieFormWidth are reset too, so the next window opens at this size.
         Me.Height = 692
         Me.Width = 832
+        MovieFormHeight = Me.Height
+        MovieFormWidth = Me.Width
     End Sub
 
     Private Sub largerBtnPB_MouseHover(sender As System.Object, e As System.EventArgs) Handles largerBtnPB.MouseHover
@@ -179,5 +184,22 @@ Public Class MovieForm
 
         MovieFormHeight = Me.Height
         MovieFormWidth = Me.Width
+    End Sub
+
+    ''' <summary>
+    ''' Alt+F4 and the system's close skip the close button, so a window still flagged as showing
+    ''' clears its flags and sends its close report here.
+    ''' </summary>
+    Private Sub MovieForm_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If MovieShowingForm Is Me Then
+            MovieShowing = False
+            MovieShowingForm = Nothing
+            Dim xmlhttp As New MSXML2.XMLHTTP30
+            xmlhttp.open("GET", InsertHistory + "&movie_window=c", False)
+            Try
+                xmlhttp.send()
+            Catch ex As Exception
+            End Try
+        End If
     End Sub
 End Class

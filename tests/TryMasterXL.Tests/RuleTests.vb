@@ -143,6 +143,29 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub AWindowClosedWithoutItsButtonOrWhileTheHistoryFailsClosesAndClearsItsFlag()
+        Dim form As MainForm = Open(1)
+        ' Alt+F4 and the window manager's close button reach the window as Close.
+        Click(form, "answer_btn")
+        AnswerShowingForm.Close()
+        Assert.False(AnswerShowing)
+        Assert.EndsWith("lesson=1&text_window=c" & vbLf, History())
+        Click(form, "movie_btn")
+        MovieShowingForm.Close()
+        Assert.False(MovieShowing)
+        Assert.EndsWith("lesson=1&movie_window=c" & vbLf, History())
+        Click(form, "answer_btn")
+        Click(form, "movie_btn")
+        For Each window As Object In New Form() {AnswerShowingForm, MovieShowingForm}
+            window.InsertHistoryURL = "http://www.courseware.example/try_master_xl2003/missing.php?lesson=1"
+            Press(window.Controls("closeBtnPB"))
+            Assert.True(window.IsDisposed)
+        Next
+        Assert.False(AnswerShowing Or MovieShowing)
+        form.Close()
+    End Sub
+
+    <Fact>
     Public Sub StartExcelDispositionRunsAgainstTheExcelStandIn()
         Dim form As MainForm = Open()
         Dim excel As Excel.Application = Nothing
