@@ -15,7 +15,7 @@ Public Class MainForm
     Public AnswerScriptWOTitle As String = ""
     Public UserType As String = ""
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call CommonSubFunc.Initialization()
         Me.Top = CoursewareTop
         Me.Left = CoursewareLeft
@@ -23,9 +23,7 @@ Public Class MainForm
         Me.Height = CoursewareHeight
     End Sub
 
-    Private Sub Form1_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
-
-        Dim path As String = System.IO.Directory.GetCurrentDirectory()
+    Private Sub MainForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
         WebBrowser1.Navigate("http://www.courseware.example/try_master_xl2003/login.php")
 
@@ -154,14 +152,14 @@ Public Class MainForm
 
         Dim ScriptString As String = ""
 
-        Dim lyricText As String = Me.WebBrowser1.DocumentText
-        Dim start As Integer = lyricText.IndexOf(Marker) + Marker.Length
-        Dim [end] As Integer = lyricText.LastIndexOf(Marker)
+        Dim documentText As String = Me.WebBrowser1.DocumentText
+        Dim start As Integer = documentText.IndexOf(Marker) + Marker.Length
+        Dim [end] As Integer = documentText.LastIndexOf(Marker)
         Dim trimChars(2) As Char
         trimChars(0) = ControlChars.Lf
         trimChars(1) = ControlChars.Cr
         If start >= 0 And [end] >= 0 And start < [end] Then
-            ScriptString = lyricText.Substring(start, [end] - start).Trim(trimChars)
+            ScriptString = documentText.Substring(start, [end] - start).Trim(trimChars)
         End If
 
         Return ScriptString
@@ -287,8 +285,6 @@ Public Class MainForm
         ' arrLine配列に1行ずつ分割して格納する
         arrLine = Me.MakeBookScript.Split(New Char() {ControlChars.Lf})
         lineCount = arrLine.Length
-
-        Dim path As String = ""
 
         Me.Top = CoursewareTop
         Me.Left = CoursewareLeft
@@ -488,23 +484,20 @@ Public Class MainForm
 
 
             Dim insert_history_URL As String = WebBrowser1.Url.ToString.Replace("lesson_page", "insert_history")
-            Dim jb As New MSXML2.XMLHTTP30
+            Dim xmlhttp As New MSXML2.XMLHTTP30
 
             Dim xlVersion As String = xlApp.Version
-            jb.open("GET", insert_history_URL & "&answer=" & correct & "&answers=" & correct_details & "&answers_desc=" & Uri.EscapeDataString(xlVersion & "@!|" & error_msg), False)
+            xmlhttp.open("GET", insert_history_URL & "&answer=" & correct & "&answers=" & correct_details & "&answers_desc=" & Uri.EscapeDataString(xlVersion & "@!|" & error_msg), False)
 
-            jb.send()     ' 解析実行
+            xmlhttp.send()     ' 解析実行
         End If
 
     End Sub
 
     Private Sub Answer()
 
-        Dim Script As String = ""
-
         Dim arrLine() As String
         Dim i As Integer
-        arrLine = Script.Split(New Char() {ControlChars.Lf})
 
         Dim showAnswerScript As String = ""
 
