@@ -34,13 +34,12 @@ Public Class AnswerForm
         AnswerShowing = True
         AnswerShowingForm = Me
         ' 解説の開始情報を送る
-        Dim insert As String = InsertHistory
-        Dim httpFileStream As New MSXML2.XMLHTTP30
+        Dim xmlhttp As New MSXML2.XMLHTTP30
         ' The URL gets "&text_window=o" appended, so InsertHistoryURL must already hold a query
         ' string. False makes send block the UI thread until the server replies, and a failed
         ' request raises out of Load.
-        httpFileStream.open("GET", insert & "&text_window=o", False)
-        httpFileStream.send()
+        xmlhttp.open("GET", InsertHistory & "&text_window=o", False)
+        xmlhttp.send()
     End Sub
 
     ' closeボタン()
@@ -63,13 +62,12 @@ Public Class AnswerForm
         AnswerShowing = False
         AnswerShowingForm = Nothing
         ' 解説の終了情報を送る
-        Dim insert As String = InsertHistory
-        Dim httpFileStream As New MSXML2.XMLHTTP30
+        Dim xmlhttp As New MSXML2.XMLHTTP30
         ' "c" marks the close. It is sent before Close and blocks the same way as the request on
         ' load; a failed report does not keep the window open.
-        httpFileStream.open("GET", insert & "&text_window=c", False)
+        xmlhttp.open("GET", InsertHistory & "&text_window=c", False)
         Try
-            httpFileStream.send()
+            xmlhttp.send()
         Catch ex As Exception
         End Try
 
@@ -124,8 +122,8 @@ Public Class AnswerForm
     Private Sub normalBtnPB_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles normalBtnPB.MouseUp
         normalBtnPB.Image = My.Resources.normalBtnOver
         ' This resets to the designer size and stores it, so a later window opens at that size too.
-        Me.Height = 692
-        Me.Width = 832
+        Me.Height = DefaultFormHeight
+        Me.Width = DefaultFormWidth
         AnswerFormHeight = Me.Height
         AnswerFormWidth = Me.Width
     End Sub
@@ -162,10 +160,10 @@ Public Class AnswerForm
         If AnswerShowingForm Is Me Then
             AnswerShowing = False
             AnswerShowingForm = Nothing
-            Dim httpFileStream As New MSXML2.XMLHTTP30
-            httpFileStream.open("GET", InsertHistory & "&text_window=c", False)
+            Dim xmlhttp As New MSXML2.XMLHTTP30
+            xmlhttp.open("GET", InsertHistory & "&text_window=c", False)
             Try
-                httpFileStream.send()
+                xmlhttp.send()
             Catch ex As Exception
             End Try
         End If
