@@ -115,14 +115,14 @@ Module Module1
     Public Const DefaultFormHeight As Integer = 692
     Public Const DefaultFormWidth As Integer = 832
     ' 動画の大きさの初期値を設定するコード、トライマスター Main モジュールに記述 2007/8/12
-    Public MovieFormHeight As Integer = 692
-    Public MovieFormWidth As Integer = 832
+    Public MovieFormHeight As Integer = DefaultFormHeight
+    Public MovieFormWidth As Integer = DefaultFormWidth
 
     ' AnswerForm Section
     ' テンプレートの大きさ初期値を設定するコード、トライマスター Main モジュールに記述 2007/8/12
     Public AnswerShowing As Boolean = False
-    Public AnswerFormHeight As Integer = 692
-    Public AnswerFormWidth As Integer = 832
+    Public AnswerFormHeight As Integer = DefaultFormHeight
+    Public AnswerFormWidth As Integer = DefaultFormWidth
 
     Public AnswerShowingForm As AnswerForm
 

@@ -150,10 +150,9 @@ Public Class MovieForm
     Private Sub normalBtnPB_MouseUp(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles normalBtnPB.MouseUp
         normalBtnPB.Image = My.Resources.normalBtnOver
 
-        ' These values equal DefaultFormHeight and DefaultFormWidth. MovieFormHeight and
-        ' MovieFormWidth are reset too, so the next window opens at this size.
-        Me.Height = 692
-        Me.Width = 832
+        ' MovieFormHeight and MovieFormWidth are reset too, so the next window opens at this size.
+        Me.Height = DefaultFormHeight
+        Me.Width = DefaultFormWidth
         MovieFormHeight = Me.Height
         MovieFormWidth = Me.Width
     End Sub
